@@ -216,6 +216,7 @@ Module Module1_UartAgreememt
         Dim K As Integer
 
         MiMa = True
+        PassWordFlag = False
         StateFLAG = True
         STATI = ""
         For K = 0 To 6
@@ -335,9 +336,8 @@ AAA:
             CCCONectFlag = True
             SendStart()
 
-            ' PassWordFlag is only assigned when all three SendStart steps answer. If an earlier
-            ' step times out it keeps its previous value, and SendStart's return value is not
-            ' checked here.
+            ' PassWordFlag is True only when all three SendStart steps answer and the password
+            ' matches, so SendStart's return value is not checked here.
             Select Case PassWordFlag
                 Case False
                     MsgboxCH(LangStr(1422), 6)
@@ -637,8 +637,7 @@ AAA:
                 Else
 
 
-                    ' An exception while reading the reply is caught, and the loop goes on to the
-                    ' next record.
+                    ' An exception while reading the reply fails the write.
                     Try
                         Sleep(10)
 
@@ -655,6 +654,7 @@ AAA:
                         End If
 
                     Catch
+                        Return False
                     End Try
 
                 End If
