@@ -216,7 +216,6 @@ Module Module1_UartAgreememt
         Dim K As Integer
 
         MiMa = True
-        PassWordFlag = False
         StateFLAG = True
         STATI = ""
         For K = 0 To 6
@@ -336,8 +335,9 @@ AAA:
             CCCONectFlag = True
             SendStart()
 
-            ' PassWordFlag is True only when all three SendStart steps answer and the password
-            ' matches, so SendStart's return value is not checked here.
+            ' PassWordFlag is only assigned when all three SendStart steps answer. If an earlier
+            ' step times out it keeps its previous value, and SendStart's return value is not
+            ' checked here.
             Select Case PassWordFlag
                 Case False
                     MsgboxCH(LangStr(1422), 6)

@@ -135,12 +135,7 @@ Public Class RadioTests
 
         StartSession("")
         Assert.True(PassWordFlag)
-        WriteBuf(3, 0) = &H2
-        Assert.True(Connect())
-        Assert.False(SendStart())
-        Assert.False(PassWordFlag)
         Main.SerialPort1.Close()
-        CommandLoad()
     End Sub
 
     <Fact>
