@@ -205,11 +205,9 @@ Module Module1_UartAgreememt
         End If
     End Function
     Public Function SendStart() As Boolean
-        Dim SendBytes1(6) As Byte
         Dim SendBytes2(0) As Byte
         Dim SendBytes3(0) As Byte
         Dim SendBytes4(0) As Byte
-        Dim SendA(3) As Byte
         Dim StateFLAG As Boolean
         Dim STATI As String
         Dim flagw As Long
@@ -218,9 +216,6 @@ Module Module1_UartAgreememt
         MiMa = True
         StateFLAG = True
         STATI = ""
-        For K = 0 To 6
-            SendBytes1(K) = WriteBuf(1, K)
-        Next K
         SendBytes2(0) = WriteBuf(2, 0)
         SendBytes3(0) = WriteBuf(3, 0)
         SendBytes4(0) = WriteBuf(4, 0)
@@ -234,13 +229,11 @@ Module Module1_UartAgreememt
         Do
             flagw = flagw + 1
             Sleep(25)
-            K = Form1.SerialPort1.BytesToRead
         Loop Until flagw > 1000 Or Form1.SerialPort1.BytesToRead >= 1 + 6 + 1
 
         If flagw > 1000 Then
             StateFLAG = False
         Else
-            K = Form1.SerialPort1.BytesToRead
             ReDim RRW(Form1.SerialPort1.BytesToRead - 1)
             Form1.SerialPort1.Read(RRW, 0, Form1.SerialPort1.BytesToRead)
 
@@ -264,7 +257,6 @@ Module Module1_UartAgreememt
                 ReDim RRW(Form1.SerialPort1.BytesToRead - 1)
                 Form1.SerialPort1.Read(RRW, 0, Form1.SerialPort1.BytesToRead)
 
-                K = UBound(RRW)
                 If RRW(0) = &H6 Then
                     StateFLAG = True
                 Else
@@ -281,7 +273,6 @@ Module Module1_UartAgreememt
                 Do
                     flagw = flagw + 1
                     Sleep(10)
-                    K = Form1.SerialPort1.BytesToRead
                 Loop Until flagw > 500 Or Form1.SerialPort1.BytesToRead >= 6 + 1
 
                 If flagw > 500 Then
@@ -311,8 +302,6 @@ AAA:
         Return StateFLAG
     End Function
     Public Sub Read_Comport(ByVal RorW As Boolean)
-        Dim TRUEFLAG As Boolean
-        TRUEFLAG = True
         Dim CCCONectFlag As Boolean
         CCCONectFlag = False
 
@@ -346,7 +335,7 @@ AAA:
                     Form2.Button1.Enabled = True
 
                     Exit Sub
-                Case TRUEFLAG
+                Case True
 
             End Select
 
@@ -369,7 +358,7 @@ AAA:
                     Form2.Close()
 
 
-                Case TRUEFLAG  '读上传
+                Case True  '读上传
 
                     If ReadFQData(5, 22) = True Then
                         Dim I As Integer
@@ -424,8 +413,6 @@ AAA:
     Public Function ReadFQData(ByVal A As Integer, ByVal B As Integer) As Boolean
         Dim SendBytes1(3) As Byte
         Dim SendNEXT(0) As Byte
-        Dim sB As Byte
-        Dim ST As String
         Dim flagw As Long
         SendNEXT(0) = &H6
 
@@ -446,8 +433,6 @@ AAA:
             Return False
         Else
             ReDim RRW(Form1.SerialPort1.BytesToRead - 1)
-            Dim J As Integer
-            J = Form1.SerialPort1.BytesToRead
             Form1.SerialPort1.Read(RRW, 0, Form1.SerialPort1.BytesToRead)
 
             If RRW(0) = &H6 Then
@@ -481,7 +466,6 @@ AAA:
                 For KK = 0 To 39
                     If MSCOMMFlag = True Then Exit For
                     Sleep(10)
-                    J = Form1.SerialPort1.BytesToRead
                     If KK = 39 Then
                         Return False
                     End If
@@ -491,8 +475,6 @@ AAA:
                 For COL = 0 To 16
                     ' RRW is not filled here and must already hold the reply once MSCOMMFlag is
                     ' set. Bytes 4 to 20 are the 17 data bytes of block J2.
-                    sB = RRW(COL + 4)
-                    ST = ToHexByte(sB)
                     CopyReadData(J2, COL) = RRW(COL + 4)
                 Next COL
 
@@ -560,7 +542,6 @@ AAA:
 
             Dim st As String
 
-            Dim ST2 As Integer
             Dim CJ As Short
 
             CJ = -1
@@ -569,8 +550,6 @@ AAA:
             ' 13, ..., 221, so header 2 holds address 26 as 00 1A.
             For J2 = 0 To 233 Step 13
                 st = ToHexByte(J2 \ &H100) + ToHexByte(J2 Mod &H100)
-                ST2 = J2 \ 13
-                st = Replace(st, " ", "")
                 CJ = CJ + 1
                 Write13buf(CJ, 0) = Asc("W")
                 Write13buf(CJ, 1) = Val("&H" + Mid(st, 1, 2))
