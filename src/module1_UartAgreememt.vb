@@ -25,14 +25,14 @@ Module Module1_UartAgreememt
     ''' enabled only when its text matches an existing port name exactly.
     ''' </summary>
     Public Sub Get_PortName()
-        Dim PortNAme() As String
+        Dim PortNames() As String
         Dim x As RadioButton
         For Each x In Form3.GroupBox1.Controls
             x.Enabled = False
         Next
 
-        PortNAme = System.IO.Ports.SerialPort.GetPortNames
-        For Each Stp As String In PortNAme
+        PortNames = System.IO.Ports.SerialPort.GetPortNames
+        For Each Stp As String In PortNames
             For Each x In Form3.GroupBox1.Controls
                 If x.Text = Stp Then
                     Try
@@ -64,18 +64,18 @@ Module Module1_UartAgreememt
     End Sub
     Public Sub CommandLoad()
         Dim Command1, Command2, Command3, Command4, Command5, Command6, Command7 As String
-        Dim loadAdd As Integer
+        Dim CharIndex As Integer
         Dim B(6) As String
         Dim A As String
-        Dim LoadS As Integer
+        Dim Address As Integer
         Dim LoadCommand As String
         TIMEREAD = 400000 '0.4s
 
         A = "DLHGRA5"
-        For loadAdd = 0 To 6
-            B(loadAdd) = Mid(A, loadAdd + 1, 1)
+        For CharIndex = 0 To 6
+            B(CharIndex) = Mid(A, CharIndex + 1, 1)
             
-        Next loadAdd
+        Next CharIndex
 
         Command1 = Hex(Asc(B(0)))
         Command2 = Hex(Asc(B(1)))
@@ -96,16 +96,16 @@ Module Module1_UartAgreememt
         StrData(4, "05")
 
         ' Rows 5 to 22 get one read frame each: 0x52, the address high and low byte, then 0x0D.
-        ' LoadS runs 0, 13, ..., 221, so row 7 holds "52 00 1A 0D". These row numbers must match
+        ' Address runs 0, 13, ..., 221, so row 7 holds "52 00 1A 0D". These row numbers must match
         ' ReadFQData(5, 22) and the 5 + J2 in WriteData.
-        For LoadS = 0 To 233 Step 13
+        For Address = 0 To 233 Step 13
             Dim StStr As String
 
-            Dim LoadaddA As Integer
-            StStr = "52" + " " + ToHexByte(LoadS \ 256) + Space(1) + ToHexByte(LoadS Mod 256) + Space(1) + "0D"
-            LoadaddA = 5 + (LoadS \ 13)
-            StrData(LoadaddA, StStr)
-        Next LoadS
+            Dim Row As Integer
+            StStr = "52" + " " + ToHexByte(Address \ 256) + Space(1) + ToHexByte(Address Mod 256) + Space(1) + "0D"
+            Row = 5 + (Address \ 13)
+            StrData(Row, StStr)
+        Next Address
     End Sub
     ''' <summary>
     ''' Parses space-separated two-digit hex tokens into WriteBuf(P, 0...) and stores the last index
@@ -209,13 +209,13 @@ Module Module1_UartAgreememt
         Dim SendBytes3(0) As Byte
         Dim SendBytes4(0) As Byte
         Dim StateFLAG As Boolean
-        Dim STATI As String
-        Dim flagw As Long
+        Dim RadioPassword As String
+        Dim WaitCount As Long
         Dim K As Integer
 
         MiMa = True
         StateFLAG = True
-        STATI = ""
+        RadioPassword = ""
         SendBytes2(0) = WriteBuf(2, 0)
         SendBytes3(0) = WriteBuf(3, 0)
         SendBytes4(0) = WriteBuf(4, 0)
@@ -225,13 +225,13 @@ Module Module1_UartAgreememt
         Form1.SerialPort1.DiscardInBuffer()
         ' Step 1 sends row 2 and waits up to about 25 s (1000 × 25 ms) for at least 8 bytes.
         Form1.SerialPort1.Write(SendBytes2, 0, 1)
-        flagw = 0
+        WaitCount = 0
         Do
-            flagw = flagw + 1
+            WaitCount = WaitCount + 1
             Sleep(25)
-        Loop Until flagw > 1000 Or Form1.SerialPort1.BytesToRead >= 1 + 6 + 1
+        Loop Until WaitCount > 1000 Or Form1.SerialPort1.BytesToRead >= 1 + 6 + 1
 
-        If flagw > 1000 Then
+        If WaitCount > 1000 Then
             StateFLAG = False
         Else
             ReDim RRW(Form1.SerialPort1.BytesToRead - 1)
@@ -242,13 +242,13 @@ Module Module1_UartAgreememt
             ' Step 2 sends row 3. The first reply byte must be 0x06, or the password step is
             ' skipped and False is returned.
             Form1.SerialPort1.Write(SendBytes3, 0, 1)
-            flagw = 0
+            WaitCount = 0
             Do
-                flagw = flagw + 1
+                WaitCount = WaitCount + 1
                 Sleep(10)
-            Loop Until flagw > 500 Or Form1.SerialPort1.BytesToRead >= 2
+            Loop Until WaitCount > 500 Or Form1.SerialPort1.BytesToRead >= 2
 
-            If flagw > 500 Then
+            If WaitCount > 500 Then
                 StateFLAG = False
                 ReDim RRW(Form1.SerialPort1.BytesToRead - 1)
                 Form1.SerialPort1.Read(RRW, 0, Form1.SerialPort1.BytesToRead)
@@ -261,7 +261,7 @@ Module Module1_UartAgreememt
                     StateFLAG = True
                 Else
                     StateFLAG = False
-                    GoTo AAA
+                    GoTo Finish
                 End If
 
                 Form1.SerialPort1.DiscardOutBuffer()
@@ -269,27 +269,27 @@ Module Module1_UartAgreememt
                 ' Step 3 sends row 4 and waits for at least 7 bytes.
                 Form1.SerialPort1.Write(SendBytes4, 0, 1)
 
-                flagw = 0
+                WaitCount = 0
                 Do
-                    flagw = flagw + 1
+                    WaitCount = WaitCount + 1
                     Sleep(10)
-                Loop Until flagw > 500 Or Form1.SerialPort1.BytesToRead >= 6 + 1
+                Loop Until WaitCount > 500 Or Form1.SerialPort1.BytesToRead >= 6 + 1
 
-                If flagw > 500 Then
+                If WaitCount > 500 Then
                     StateFLAG = False
                 Else
                     ReDim RRW(Form1.SerialPort1.BytesToRead - 1)
                     Form1.SerialPort1.Read(RRW, 0, Form1.SerialPort1.BytesToRead)
 
 
-                    STATI = ""
+                    RadioPassword = ""
                     ' Byte 0 is skipped. The rest is converted by MCodeREAD with spaces removed,
                     ' and the result must equal TextBox1 exactly.
                     For K = 1 To UBound(RRW)
-                        STATI = Replace(STATI + MCodeREAD(RRW(K)), " ", "")
+                        RadioPassword = Replace(RadioPassword + MCodeREAD(RRW(K)), " ", "")
                     Next K
 
-                    If STATI = Form1.TextBox1.Text Then
+                    If RadioPassword = Form1.TextBox1.Text Then
                         PassWordFlag = True
                     Else
                         PassWordFlag = False
@@ -298,12 +298,12 @@ Module Module1_UartAgreememt
                 End If
             End If
         End If
-AAA:
+Finish:
         Return StateFLAG
     End Function
     Public Sub Read_Comport(ByVal RorW As Boolean)
-        Dim CCCONectFlag As Boolean
-        CCCONectFlag = False
+        Dim ConnectedFlag As Boolean
+        ConnectedFlag = False
 
         ' The port name comes from COMStatus, which Set_comport fills. UART_Init must run before
         ' Open.
@@ -321,7 +321,7 @@ AAA:
 
 
         If Connect() = True Then
-            CCCONectFlag = True
+            ConnectedFlag = True
             SendStart()
 
             ' PassWordFlag is only assigned when all three SendStart steps answer. If an earlier
@@ -391,9 +391,9 @@ AAA:
         End If
 
 
-        ' CCCONectFlag stays False only when Connect fails, and Connect has already closed the
+        ' ConnectedFlag stays False only when Connect fails, and Connect has already closed the
         ' port then.
-        If CCCONectFlag = False Then
+        If ConnectedFlag = False Then
             MsgboxCH(LangStr(1417), 6)
             Form2.Button1.Enabled = True
         End If
@@ -413,7 +413,7 @@ AAA:
     Public Function ReadFQData(ByVal A As Integer, ByVal B As Integer) As Boolean
         Dim SendBytes1(3) As Byte
         Dim SendNEXT(0) As Byte
-        Dim flagw As Long
+        Dim WaitCount As Long
         SendNEXT(0) = &H6
 
         ' One step per block, e.g. rows 5 to 22 give 18.
@@ -423,13 +423,13 @@ AAA:
         Form1.SerialPort1.DiscardOutBuffer()
         Form1.SerialPort1.DiscardInBuffer()
         Form1.SerialPort1.Write(SendNEXT, 0, 1)
-        flagw = 0
+        WaitCount = 0
         Do
-            flagw = flagw + 1
+            WaitCount = WaitCount + 1
             Sleep(10)
-        Loop Until flagw > 500 Or Form1.SerialPort1.BytesToRead >= 1
+        Loop Until WaitCount > 500 Or Form1.SerialPort1.BytesToRead >= 1
 
-        If flagw > 500 Then
+        If WaitCount > 500 Then
             Return False
         Else
             ReDim RRW(Form1.SerialPort1.BytesToRead - 1)
@@ -497,15 +497,15 @@ AAA:
     End Function
 
     Public Function WriteData(ByVal A As Integer, ByVal B As Integer) As Boolean
-        Dim RRW2() As Byte
+        Dim ReplyBuf() As Byte
         Dim SendBytes1(16) As Byte
         WRITEMIMA()
         Dim J2 As Integer
-        Dim flagw As Long
+        Dim WaitCount As Long
         Dim SendBytes2(3) As Byte
-        Dim SendSTX(0) As Byte
+        Dim SendNEXT(0) As Byte
 
-        SendSTX(0) = &H6
+        SendNEXT(0) = &H6
 
         Form2.ProgressBar1.Maximum = B - A + 1
         Form2.ProgressBar1.Value = 0
@@ -517,14 +517,14 @@ AAA:
 
         Form1.SerialPort1.DiscardOutBuffer()
         Form1.SerialPort1.DiscardInBuffer()
-        Form1.SerialPort1.Write(SendSTX, 0, 1)
-        flagw = 0
+        Form1.SerialPort1.Write(SendNEXT, 0, 1)
+        WaitCount = 0
         Do
-            flagw = flagw + 1
+            WaitCount = WaitCount + 1
             Sleep(10)
-        Loop Until flagw > 500 Or Form1.SerialPort1.BytesToRead >= 1
+        Loop Until WaitCount > 500 Or Form1.SerialPort1.BytesToRead >= 1
 
-        If flagw > 500 Then
+        If WaitCount > 500 Then
             Return False
         Else
             ReDim RRW(Form1.SerialPort1.BytesToRead - 1)
@@ -584,7 +584,7 @@ AAA:
 
 
                 Dim I As Integer
-                Dim ST8 As Integer
+                Dim BytesWaiting As Integer
 
                 For I = 0 To 16
                     SendBytes1(I) = Write13buf(J2, I)
@@ -597,20 +597,20 @@ AAA:
 
                 Sleep(10)
 
-                flagw = 0
+                WaitCount = 0
 
                 Do
-                    flagw = flagw + 1
+                    WaitCount = WaitCount + 1
                     Sleep(10)
-                    ST8 = Form1.SerialPort1.BytesToRead
-                Loop Until flagw > 600 Or ST8 >= 18
+                    BytesWaiting = Form1.SerialPort1.BytesToRead
+                Loop Until WaitCount > 600 Or BytesWaiting >= 18
 
                 ' The bar advances before the reply is checked, so it also moves for a record that
                 ' fails.
                 Form2.ProgressBar1.Value += 1
 
 
-                If flagw > 600 Then
+                If WaitCount > 600 Then
                     Return False
 
                 Else
@@ -621,12 +621,12 @@ AAA:
                         Sleep(10)
 
 
-                        ReDim RRW2(Form1.SerialPort1.BytesToRead - 1)
-                        Form1.SerialPort1.Read(RRW2, 0, Form1.SerialPort1.BytesToRead)
+                        ReDim ReplyBuf(Form1.SerialPort1.BytesToRead - 1)
+                        Form1.SerialPort1.Read(ReplyBuf, 0, Form1.SerialPort1.BytesToRead)
 
                         ' Each 17-byte frame must be answered with at least 18 bytes, and byte 17
                         ' must be 0x66. Any other value stops the write.
-                        If RRW2(17) = &H66 Then
+                        If ReplyBuf(17) = &H66 Then
 
                         Else
                             Return False
