@@ -32,7 +32,7 @@ Public Class Form1
 
     ''' <summary>
     ''' ReceivedType 2 waits for the 9 bytes of the handshake, 3 for the 21 of a read block; they all go
-    ''' into RRW and MSCOMMFlag is set. Other types poll BytesToRead themselves.
+    ''' into ReceiveBuf and MSCOMMFlag is set. Other types poll BytesToRead themselves.
     ''' </summary>
     Private Sub SerialPort1_DataReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
         Dim N As Integer
@@ -45,8 +45,8 @@ Public Class Form1
                 Exit Sub
         End Select
         If SerialPort1.BytesToRead >= N Then
-            ReDim RRW(SerialPort1.BytesToRead - 1)
-            SerialPort1.Read(RRW, 0, RRW.Length)
+            ReDim ReceiveBuf(SerialPort1.BytesToRead - 1)
+            SerialPort1.Read(ReceiveBuf, 0, ReceiveBuf.Length)
             MSCOMMFlag = True
         End If
     End Sub

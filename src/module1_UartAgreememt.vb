@@ -176,11 +176,11 @@ Module Module1_UartAgreememt
                 Else
                     ' Both 0x06 and 0x66 in byte 8 count as connected; only the AgreementFlag
                     ' value differs.
-                    If RRW(8) = &H6 Then
+                    If ReceiveBuf(8) = &H6 Then
                         Connect = True
                         AgreementFlag = True
 
-                    ElseIf RRW(8) = &H66 Then
+                    ElseIf ReceiveBuf(8) = &H66 Then
                         Connect = True
                         AgreementFlag = False
                     Else
@@ -234,8 +234,8 @@ Module Module1_UartAgreememt
         If WaitCount > 1000 Then
             StateFLAG = False
         Else
-            ReDim RRW(Form1.SerialPort1.BytesToRead - 1)
-            Form1.SerialPort1.Read(RRW, 0, Form1.SerialPort1.BytesToRead)
+            ReDim ReceiveBuf(Form1.SerialPort1.BytesToRead - 1)
+            Form1.SerialPort1.Read(ReceiveBuf, 0, Form1.SerialPort1.BytesToRead)
 
             Form1.SerialPort1.DiscardOutBuffer()
             Form1.SerialPort1.DiscardInBuffer()
@@ -250,14 +250,14 @@ Module Module1_UartAgreememt
 
             If WaitCount > 500 Then
                 StateFLAG = False
-                ReDim RRW(Form1.SerialPort1.BytesToRead - 1)
-                Form1.SerialPort1.Read(RRW, 0, Form1.SerialPort1.BytesToRead)
+                ReDim ReceiveBuf(Form1.SerialPort1.BytesToRead - 1)
+                Form1.SerialPort1.Read(ReceiveBuf, 0, Form1.SerialPort1.BytesToRead)
 
             Else
-                ReDim RRW(Form1.SerialPort1.BytesToRead - 1)
-                Form1.SerialPort1.Read(RRW, 0, Form1.SerialPort1.BytesToRead)
+                ReDim ReceiveBuf(Form1.SerialPort1.BytesToRead - 1)
+                Form1.SerialPort1.Read(ReceiveBuf, 0, Form1.SerialPort1.BytesToRead)
 
-                If RRW(0) = &H6 Then
+                If ReceiveBuf(0) = &H6 Then
                     StateFLAG = True
                 Else
                     StateFLAG = False
@@ -278,15 +278,15 @@ Module Module1_UartAgreememt
                 If WaitCount > 500 Then
                     StateFLAG = False
                 Else
-                    ReDim RRW(Form1.SerialPort1.BytesToRead - 1)
-                    Form1.SerialPort1.Read(RRW, 0, Form1.SerialPort1.BytesToRead)
+                    ReDim ReceiveBuf(Form1.SerialPort1.BytesToRead - 1)
+                    Form1.SerialPort1.Read(ReceiveBuf, 0, Form1.SerialPort1.BytesToRead)
 
 
                     RadioPassword = ""
                     ' Byte 0 is skipped. The rest is converted by MCodeREAD with spaces removed,
                     ' and the result must equal TextBox1 exactly.
-                    For K = 1 To UBound(RRW)
-                        RadioPassword = Replace(RadioPassword + MCodeREAD(RRW(K)), " ", "")
+                    For K = 1 To UBound(ReceiveBuf)
+                        RadioPassword = Replace(RadioPassword + MCodeREAD(ReceiveBuf(K)), " ", "")
                     Next K
 
                     If RadioPassword = Form1.TextBox1.Text Then
@@ -432,10 +432,10 @@ Finish:
         If WaitCount > 500 Then
             Return False
         Else
-            ReDim RRW(Form1.SerialPort1.BytesToRead - 1)
-            Form1.SerialPort1.Read(RRW, 0, Form1.SerialPort1.BytesToRead)
+            ReDim ReceiveBuf(Form1.SerialPort1.BytesToRead - 1)
+            Form1.SerialPort1.Read(ReceiveBuf, 0, Form1.SerialPort1.BytesToRead)
 
-            If RRW(0) = &H6 Then
+            If ReceiveBuf(0) = &H6 Then
 
             Else
                 Return False
@@ -473,9 +473,9 @@ Finish:
 
                 Dim COL As Integer
                 For COL = 0 To 16
-                    ' RRW is not filled here and must already hold the reply once MSCOMMFlag is
+                    ' ReceiveBuf is not filled here and must already hold the reply once MSCOMMFlag is
                     ' set. Bytes 4 to 20 are the 17 data bytes of block J2.
-                    CopyReadData(J2, COL) = RRW(COL + 4)
+                    CopyReadData(J2, COL) = ReceiveBuf(COL + 4)
                 Next COL
 
                 Form2.ProgressBar1.Value += 1
@@ -483,13 +483,13 @@ Finish:
             Next J2
 
             ' A single "b" byte ends the session after the last block. Whatever is already waiting
-            ' is read into RRW and not checked.
+            ' is read into ReceiveBuf and not checked.
             Dim BUFF(0) As Byte
             BUFF(0) = Asc("b")
             Form1.SerialPort1.DiscardOutBuffer()
             Form1.SerialPort1.DiscardInBuffer()
             Form1.SerialPort1.Write(BUFF, 0, 1)
-            Form1.SerialPort1.Read(RRW, 0, Form1.SerialPort1.BytesToRead)
+            Form1.SerialPort1.Read(ReceiveBuf, 0, Form1.SerialPort1.BytesToRead)
             Return True
 
         End If
@@ -527,10 +527,10 @@ Finish:
         If WaitCount > 500 Then
             Return False
         Else
-            ReDim RRW(Form1.SerialPort1.BytesToRead - 1)
-            Form1.SerialPort1.Read(RRW, 0, Form1.SerialPort1.BytesToRead)
+            ReDim ReceiveBuf(Form1.SerialPort1.BytesToRead - 1)
+            Form1.SerialPort1.Read(ReceiveBuf, 0, Form1.SerialPort1.BytesToRead)
 
-            If RRW(0) = &H6 Then
+            If ReceiveBuf(0) = &H6 Then
 
             Else
                 Return False
@@ -645,7 +645,7 @@ Finish:
             Form1.SerialPort1.DiscardOutBuffer()
             Form1.SerialPort1.DiscardInBuffer()
             Form1.SerialPort1.Write(BUFF, 0, 1)
-            Form1.SerialPort1.Read(RRW, 0, Form1.SerialPort1.BytesToRead)
+            Form1.SerialPort1.Read(ReceiveBuf, 0, Form1.SerialPort1.BytesToRead)
             Return True
 
         End If

@@ -1,5 +1,5 @@
 Module Module2_PublicData
-    Public RRW() As Byte
+    Public ReceiveBuf() As Byte
     Public WriteBuf(22, 7) As Byte
     Public ComD(22) As Integer
     Public ReadData(22, 16) As Byte
