@@ -6,6 +6,6 @@ Public Class Form2
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Button1.Enabled = False
-        Read_Comport(RorW)
+        ReadWrite_Comport(RorW)
     End Sub
 End Class

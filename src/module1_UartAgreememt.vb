@@ -301,7 +301,7 @@ Module Module1_UartAgreememt
 Finish:
         Return StateFLAG
     End Function
-    Public Sub Read_Comport(ByVal RorW As Boolean)
+    Public Sub ReadWrite_Comport(ByVal RorW As Boolean)
         Dim ConnectedFlag As Boolean
         ConnectedFlag = False
 

@@ -12,7 +12,7 @@ Public Class RadioTests
     End Property
 
     ''' <summary>
-    ''' Read_Comport's steps up to the password check, on the port that Set_comport chose.
+    ''' ReadWrite_Comport's steps up to the password check, on the port that Set_comport chose.
     ''' </summary>
     Private Sub StartSession(ByVal Password As String)
         CommandLoad()
