@@ -132,13 +132,11 @@ Module Module1_UartAgreememt
                     Else
                         Exit Sub
                     End If
-                    Exit Select
                 Case 3
                     h = Val("&H" + Mid(STmp1, 1, 2))
                     a = a + 1
                     WriteBuf(P, a) = h
                     STmp1 = Trim(Mid(STmp1, n + 1, Len(STmp1) - n))
-                    Exit Select
             End Select
         Loop While n <> 0
         ComD(P) = a
